@@ -1299,7 +1299,7 @@ Module invModule
         ' Mid(...,2,4) removes that space. Right("0" & ...,2) zero-pads the month, so March
         ' becomes "03" and todayDate0 becomes "03-2024".
         todayDate0 = (Right("0" & (LTrim(Str(Month(Now)))), 2) & "-" & (Mid(Str(Year(Now)), 2, 4)))
-        dateday0 = (Right("0" & (LTrim(Str(Day(Now)))), 2))
+        dateday0 = (Right("0" & (LTrim(Str(Now.Day))), 2))
         datemonth0 = (Right("0" & (LTrim(Str(Month(Now)))), 2))
         datedash0 = "-"
         dateyear0 = (Mid(Str(Year(Now)), 2, 4))

@@ -97,6 +97,9 @@ Public Class mainForm
 
         mainPanel.Dock = DockStyle.Fill
         setupPanel.Dock = DockStyle.Fill
+        ' The panels cover the whole form, so it is invalidated for its first Paint, which asks
+        ' for the sync PIN.
+        Me.Invalidate()
 
     End Sub
 
@@ -355,9 +358,10 @@ Public Class mainForm
         OpenFileDialog1.ShowDialog()
         Dim filename As String = OpenFileDialog1.FileName
         If Trim(filename) <> "" Then
-            ' Keeps the folder up to and including the last backslash, so "D:\data\x.dat" gives
-            ' "D:\data\". The current directory is restored because the dialog can change it.
-            filename = filename.Substring(0, filename.LastIndexOf("\") + 1)
+            ' Keeps the folder up to the last separator and ends it with a backslash, so
+            ' "D:\data\x.dat" gives "D:\data\" (and "/data/x.dat" gives "/data\"). The current
+            ' directory is restored because the dialog can change it.
+            filename = filename.Substring(0, filename.LastIndexOf(Path.DirectorySeparatorChar)) & "\"
             pathBox.Text = Trim(filename)
             ChDir(CDIR)
 
@@ -616,9 +620,9 @@ Public Class mainForm
         If stockck.Checked = True Then
             Dim Fname2 As String
             For Each foundFile As String In My.Computer.FileSystem.GetFiles(Trim(Syncfile0.Syncpath0), FileIO.SearchOption.SearchTopLevelOnly, "*.Pb?")
-                ' Mid is 1-based and LastIndexOf is 0-based, so +2 starts just after the last
-                ' backslash. Example: "C:\d\x.Pbr" gives "x.Pbr".
-                Fname2 = Mid(foundFile, foundFile.LastIndexOf("\") + 2)
+                ' The file name alone, whichever separator the system returns. Example: "C:\d\x.Pbr"
+                ' gives "x.Pbr".
+                Fname2 = Path.GetFileName(foundFile)
                 FileIO.FileSystem.CopyFile(foundFile, NetPath & Fname2, True)
             Next
 
@@ -703,9 +707,9 @@ HERE:
                         loadNoPath(Trim(Syncfile0.Syncpath0) & "Anamedata.bw3", 0, custrecnum, 10, custln)
                     End If
 
-                    ' The points amount comes from IvTopTemp0, not IvTopRec0. It is subtracted
-                    ' here and added at 1555.
-                    tot1 = Val(IvTopTemp0.pointBAL0)
+                    ' IvTopRec0 still holds the earlier office copy, so its points are taken off
+                    ' here; the posted invoice's points are added below.
+                    tot1 = Val(IvTopRec0.pointBAL0)
                     custrec0.pointBAL0 = Format(Val(custrec0.pointBAL0) - tot1, "0")
                     custrec0.locktag0 = "0"
                     saveNoPath(Trim(Syncfile0.Syncpath0) & "Anamedata.bw3", 0, custrecnum, 10, custln)
@@ -762,7 +766,7 @@ HERE:
                     loadNoPath(Trim(Syncfile0.Syncpath0) & "Anamedata.bw3", 0, custrecnum, 10, custln)
                 End If
 
-                tot1 = Val(IvTopTemp0.pointBAL0)
+                tot1 = Val(IvTopRec0.pointBAL0)
                 custrec0.pointBAL0 = Format(Val(custrec0.pointBAL0) + tot1, "0")
                 custrec0.locktag0 = "0"
                 saveNoPath(Trim(Syncfile0.Syncpath0) & "Anamedata.bw3", 0, custrecnum, 10, custln)
