@@ -53,6 +53,9 @@ Public Class PasswordForm
     Private Sub PasswordForm_VisibleChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.VisibleChanged
         Dim x, y As Integer
         Dim fil As String
+        ' Hiding the dialog ends it; its result says so too, without which Mono leaves the other
+        ' windows disabled.
+        If Not Visible And Modal Then DialogResult = DialogResult.Cancel
         PasswordBox.Select()
 
         If pinUnlocked = 1 Then Me.Hide()

@@ -73,11 +73,11 @@ Module Helpers
     ''' <summary>
     ''' Runs action while a timer answers what it opens (see AnswerOpen). Returns how many it answered.
     ''' </summary>
-    Function Answering(ByVal action As Action, Optional ByVal yes As Boolean = True, Optional ByVal pin As String = Nothing) As Integer
+    Function Answering(ByVal action As Action, Optional ByVal yes As Boolean = True, Optional ByVal pin As String = Nothing, Optional ByVal reply As String = Nothing) As Integer
         Dim answered As Integer
         Dim tick As New Timer With {.Interval = 100}
         AddHandler tick.Tick, Sub()
-                                  If AnswerOpen(yes, pin) Then answered += 1
+                                  If AnswerOpen(yes, pin, reply) Then answered += 1
                               End Sub
         tick.Start()
         Try
@@ -89,21 +89,23 @@ Module Helpers
     End Function
 
     ''' <summary>
-    ''' Types pin into the PIN dialog and presses OK, or presses the Yes of an open message box (No
-    ''' when yes is False), else its OK or only button. Mono shows a message box as a form of its own.
-    ''' True when something was answered.
+    ''' Types pin into the PIN dialog and presses OK, types reply into an input box and presses OK,
+    ''' or presses the Yes of an open message box (No when yes is False), else its first button. Mono shows both boxes as forms of their own. True when something was answered.
     ''' </summary>
-    Function AnswerOpen(ByVal yes As Boolean, ByVal pin As String) As Boolean
+    Function AnswerOpen(ByVal yes As Boolean, ByVal pin As String, Optional ByVal reply As String = Nothing) As Boolean
         If pin IsNot Nothing AndAlso Forms.PasswordForm.Visible Then
             Forms.PasswordForm.PasswordBox.Text = pin
             Forms.PasswordForm.OK_Button.PerformClick()
             Return True
         End If
         For Each box As Form In Application.OpenForms
-            If box.Modal AndAlso box.GetType().Name.Contains("MessageBox") Then
+            If box.Modal AndAlso box.AcceptButton IsNot Nothing AndAlso box.Controls.OfType(Of TextBox)().Any() Then
+                box.Controls.OfType(Of TextBox)().First().Text = reply
+                box.AcceptButton.PerformClick()
+                Return True
+            ElseIf box.Modal AndAlso box.GetType().Name.Contains("MessageBox") Then
                 Dim buttons = box.Controls.OfType(Of Button)().ToList()
-                Dim pick = buttons.Find(Function(b) b.DialogResult = If(yes, DialogResult.Yes, DialogResult.No))
-                If pick Is Nothing Then pick = buttons.Find(Function(b) b.DialogResult = DialogResult.OK)
+                Dim pick = buttons.Find(Function(b) b.Text.Replace("&", "") = If(yes, "Yes", "No"))
                 If pick Is Nothing Then pick = buttons(0)
                 pick.PerformClick()
                 Return True

@@ -89,6 +89,7 @@ Public Class JobTests
         Read("office\Binvtop.iv3", 1, 20, IvTopLn)
         Assert.Equal("Sent", Trim(IvTopRec0.pda0))
         NetPath = ".\mobile\"
+        partrec0 = New Partrec()
         loadone("PARTS.Pbr", 0, 2, 1, partln)
         Assert.Equal("8", Trim(partrec0.Stock0))
     End Sub
