@@ -116,7 +116,7 @@ Public Class RuleTests
     <Fact>
     Sub StockAndSales_MoveBySaleStatus()
         Started()
-        Dim line As InvLine
+        Dim line As New InvLine
         cleanInvline(line)
         line.recordNum0 = "2"
         line.FileName0 = "PARTS"
