@@ -38,7 +38,7 @@ Public Class keypad
     Private Sub shiftkeys(ByVal shifted As Boolean)
         shiftOn = shifted
         For Each key As Control In keyPanel.Controls
-            If Len(key.Tag) = 1 And Char.IsLetter(key.Tag) Then
+            If Len(key.Tag) = 1 AndAlso Char.IsLetter(key.Tag) Then
                 If shiftOn Then key.Tag = UCase(key.Tag) Else key.Tag = LCase(key.Tag)
                 key.Text = key.Tag
             End If
