@@ -64,6 +64,17 @@ Module Helpers
     End Sub
 
     ''' <summary>
+    ''' Stock and back orders of the mixer tap, PARTS.Pbr record 2 in the sample's folder.
+    ''' </summary>
+    Function Tap(ByVal folder As String) As String
+        NetPath = ".\" & folder & "\"
+        partrec0 = New Partrec()
+        loadone("PARTS.Pbr", 0, 2, 1, partln)
+        NetPath = ".\mobile\"
+        Return Trim(partrec0.Stock0) & "/" & Trim(partrec0.backord0)
+    End Function
+
+    ''' <summary>
     ''' Reads record rcnum of a file under the sample folder into the record of loadNoPath type typ.
     ''' </summary>
     Sub Read(ByVal name As String, ByVal rcnum As Integer, ByVal typ As Integer, ByVal ln As Integer)

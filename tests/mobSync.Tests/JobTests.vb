@@ -88,10 +88,7 @@ Public Class JobTests
         Assert.Equal("Office Only Pty", Trim(IvTopRec0.name0))
         Read("office\Binvtop.iv3", 1, 20, IvTopLn)
         Assert.Equal("Sent", Trim(IvTopRec0.pda0))
-        NetPath = ".\mobile\"
-        partrec0 = New Partrec()
-        loadone("PARTS.Pbr", 0, 2, 1, partln)
-        Assert.Equal("8", Trim(partrec0.Stock0))
+        Assert.Equal("8/0", Tap("mobile"))
     End Sub
 
     <Fact>

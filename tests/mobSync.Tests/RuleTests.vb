@@ -11,16 +11,6 @@ Public Class RuleTests
         Return Path.Combine(CurDir(), "office", Format(Now, "MM-yyyy") & ".LG3")
     End Function
 
-    ''' <summary>
-    ''' Stock and back orders of the mixer tap, PARTS.Pbr record 2 in the office folder.
-    ''' </summary>
-    Function Tap() As String
-        NetPath = ".\office\"
-        loadone("PARTS.Pbr", 0, 2, 1, partln)
-        NetPath = ".\mobile\"
-        Return Trim(partrec0.Stock0) & "/" & Trim(partrec0.backord0)
-    End Function
-
     <Fact>
     Sub TaggedInvoices_ToSendAndSyncForTheUserAsSalesPersonOrServiceman()
         Dim dir = Sample()
@@ -74,7 +64,7 @@ Public Class RuleTests
         Assert.Equal(("101", "01", "B0003", "00000110.00", "000010.00", "00002"), (LEDrec0.cat0, LEDrec0.BANK0, Trim(LEDrec0.inv0), LEDrec0.RecTot0, Trim(LEDrec0.tax0), LEDrec0.AcctSuppNum0))
         Read("office\Anamedata.bw3", 2, 10, custln)
         Assert.Equal(("150", "B3"), (Trim(custrec0.pointBAL0), Trim(custrec0.lastinv0)))
-        Assert.Equal("8/0", Tap())
+        Assert.Equal("8/0", Tap("office"))
 
         loadInvoice(NetPath, "A", 1)
         IvTopRec0.invTotal0 = "120.00"
@@ -87,7 +77,7 @@ Public Class RuleTests
         Assert.Equal("160", Trim(custrec0.pointBAL0))
         Read("office\Binvtop.iv3", 3, 20, IvTopLn)
         Assert.Equal("120.00", Trim(IvTopRec0.invTotal0))
-        Assert.Equal("8/0", Tap())
+        Assert.Equal("8/0", Tap("office"))
     End Sub
 
     <Fact>
@@ -125,19 +115,19 @@ Public Class RuleTests
         line.tax0 = "10"
         line.Sell0 = "55"
         AdjustStockAndSales(0, line, "P", 12, 2026, 0)
-        Assert.Equal("8/0", Tap())
+        Assert.Equal("8/0", Tap("office"))
         NetPath = ".\office\"
         loadone("PARTS2027.Pbs", 0, 2, 24, saleLn)
         Assert.Equal(("2", "100", "110", "60"), (Trim(salefileRec0.salesmonth0(12).partsoldQut0), Trim(salefileRec0.salesmonth0(12).partSoldEx0), Trim(salefileRec0.salesmonth0(0).partsold0), Trim(salefileRec0.salesmonth0(0).partcost0)))
         AdjustStockAndSales(0, line, "B", 12, 2026, 0)
-        Assert.Equal("8/2", Tap())
+        Assert.Equal("8/2", Tap("office"))
         AdjustStockAndSales(0, line, "Q", 12, 2026, 0)
-        Assert.Equal("8/2", Tap())
+        Assert.Equal("8/2", Tap("office"))
         AdjustStockAndSales(0, line, "P", 12, 2026, 1)
-        Assert.Equal("10/2", Tap())
+        Assert.Equal("10/2", Tap("office"))
         line.linkQty0 = "3"
         AdjustStockAndSales(0, line, "P", 12, 2026, 0)
-        Assert.Equal("4/2", Tap())
+        Assert.Equal("4/2", Tap("office"))
     End Sub
 
     <Fact>
