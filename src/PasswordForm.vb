@@ -10,7 +10,8 @@ Public Class PasswordForm
         PasswordBox.Select()
         ' Spaces around the entry are trimmed, so " 1234 " matches 1234.
         If Trim(PasswordBox.Text) = pin Then
-            If unlockck.Checked = True Then
+            ' Keep unlocked is offered for area 12 only, so only its PIN sets it.
+            If unlockck.Checked = True And password = 12 Then
                 pinUnlocked = 1
             End If
             Me.Hide()
@@ -58,7 +59,8 @@ Public Class PasswordForm
         If Not Visible And Modal Then DialogResult = DialogResult.Cancel
         PasswordBox.Select()
 
-        If pinUnlocked = 1 Then Me.Hide()
+        ' Kept unlocked opens area 12 alone; every other area asks for its own PIN.
+        If pinUnlocked = 1 And password = 12 Then Me.Hide()
         ' If computer is 2, this reads "InvSetup2.fil".
         fil = "InvSetup" & computer & ".fil"
         x = 0 : y = 1

@@ -1458,6 +1458,7 @@ Module invModule
         AdjRect0.Height -= 1
         AdjRect0.Width -= 1
         e.Graphics.DrawRectangle(Pen0, AdjRect0)
+        Pen0.Dispose()
     End Sub
     Public Sub DialComPort(ByVal Portnum As String, ByVal BaudRate As String, ByVal number As String)
         On Error GoTo L0
@@ -1485,6 +1486,7 @@ Module invModule
         MyPort.WriteLine("ATH" & vbCrLf)
 ' Reached both after a normal hang-up and after any error, so the port is closed on either path.
 L0:
+        If Err.Number <> 0 Then MsgBox(Portnum & " could not dial " & Str(Err.Number) & " - " & Err.Description, MsgBoxStyle.Critical)
         MyPort.Close()
 
     End Sub

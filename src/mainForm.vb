@@ -71,7 +71,7 @@ Public Class mainForm
         Next
         LoadFile("bank.fil", 40, 8, bkln)
         For I = 1 To 40
-            bankCombo.Items.Add(Strings.Right("0" & Str(I), 2) & " - " & Trim(bank0(I).bankname0))
+            bankCombo.Items.Add(Strings.Right("0" & Trim(Str(I)), 2) & " - " & Trim(bank0(I).bankname0))
         Next
 
         loadsetups()
@@ -470,9 +470,10 @@ Public Class mainForm
 
         MsgBox("Please connect to main computer now before you press 'OK' " & vbCr & "and Close all GarroNex Applications", MsgBoxStyle.Critical Or MsgBoxStyle.Question Or MsgBoxStyle.SystemModal, "Warning")
 
-        ' From here on a failed copy, for example a letterhead picture that does not exist, is
-        ' skipped and the sync goes on.
-        On Error Resume Next
+        ' From here on a failed copy or posting step stops the sync at SyncError and the user is
+        ' told. Only the letterhead copies (a picture that does not exist) and the Pictures folder
+        ' are skipped when they fail.
+        On Error GoTo SyncError
 
         ' The main data file must exist in the sync folder before anything is copied or posted.
         Dim tempV As New IO.FileInfo(Trim(Syncfile0.Syncpath0) & "GarroNex.dat")
@@ -507,6 +508,7 @@ Public Class mainForm
         If settingCk.Checked = True Then
             FileIO.FileSystem.CopyFile(Trim(Syncfile0.Syncpath0) & "AllSetup.fil", NetPath & "AllSetup.fil", True)
             If MsgBox("Do you wish to update the Letter Head from main program Master Letter head?", MsgBoxStyle.Question Or MsgBoxStyle.YesNo Or MsgBoxStyle.DefaultButton2, "Hotkey Update") = MsgBoxResult.Yes Then
+                On Error Resume Next
                 FileIO.FileSystem.CopyFile(Trim(Syncfile0.Syncpath0) & "condition.fil", NetPath & "condition.fil", True)
                 FileIO.FileSystem.CopyFile(Trim(Syncfile0.Syncpath0) & "lheadpic.bmp", NetPath & "lheadpic.bmp", True)
                 FileIO.FileSystem.CopyFile(Trim(Syncfile0.Syncpath0) & "lheadpic.jpg", NetPath & "lheadpic.jpg", True)
@@ -517,6 +519,7 @@ Public Class mainForm
                 FileIO.FileSystem.CopyFile(Trim(Syncfile0.Syncpath0) & "lheadpic.bmp", NetPath & "lheadpic-" & computer & ".bmp", True)
                 FileIO.FileSystem.CopyFile(Trim(Syncfile0.Syncpath0) & "lhead1.fil", NetPath & "lhead-" & computer & ".fil", True)
             End If
+            On Error GoTo SyncError
             If MsgBox("Do you wish to update hotkeys from main program?", MsgBoxStyle.YesNo Or MsgBoxStyle.Question Or MsgBoxStyle.DefaultButton2, "Hotkey Update") = MsgBoxResult.Yes Then
                 FileIO.FileSystem.CopyFile(Trim(Syncfile0.Syncpath0) & "hotkeys.fil", NetPath & "hotkeys.fil", True)
             End If
@@ -646,6 +649,9 @@ Public Class mainForm
         MsgBox("  Import All Done!  ")
         loadprogram("MobInv.exe")
         Application.Exit()
+        End
+SyncError:
+        MsgBox(Err.Description & vbCr & "The Sync Program will now close Please redo Sync when errors are fixed", MsgBoxStyle.Critical, "Close Program")
         End
 
     End Sub

@@ -712,8 +712,8 @@ errorh:
             FileClose(1)
             Exit Sub
         End If
-        ' Under 20 bank records, all 40 are reset. From 20 to 39, only records 21 to 40 are
-        ' written and 1 to 20 stay in the file.
+        ' Under 20 bank records, all 40 are reset. From 20 to 39, the records after the last one
+        ' are written up to 40 and all 40 are then read.
         If typ = 8 And endi < 20 Then
             For I = 1 To 40
                 bank0(I).bankname0 = "Bank"
@@ -730,7 +730,7 @@ errorh:
             Exit Sub
         End If
         If typ = 8 And endi < 40 Then
-            For I = 21 To 40
+            For I = endi + 1 To 40
                 bank0(I).bankname0 = "Bank"
                 bank0(I).banklastchq0 = "0 "
                 bank0(I).bankactnum0 = "0"
@@ -741,8 +741,7 @@ errorh:
                 bank0(I).cardname0 = " "
                 FilePut(1, bank0(I), I)
             Next
-            FileClose(1)
-            Exit Sub
+            endi = 40
         End If
         If typ = 4 Then
             ' An empty user file gets 50 blank users and endi stays 0, so the read loop is
@@ -1073,6 +1072,7 @@ errorh:
                     Savenewcust(Trim(Syncfile0.Syncpath0) & "Anamedata.bw3", tempend, custrecnum, custln)
                     If tempend = 0 Then
                         MsgBox("file full 20000 records")
+                        fs.Close()
                         Exit Sub
                     End If
                     loadone("ANameMemo.bw1", 0, idx, 11, 256)

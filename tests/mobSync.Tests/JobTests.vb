@@ -14,7 +14,7 @@ Public Class JobTests
         Assert.Equal("01 - Bob Mobile    ", main.userCombo.Items(0))
         Assert.Equal(0, main.userCombo.SelectedIndex)
         Assert.Equal("101 - Sales", main.catCombo.Items(0))
-        Assert.Equal(" 1 - Cheque Account", main.bankCombo.Items(0))
+        Assert.Equal("01 - Cheque Account", main.bankCombo.Items(0))
         Assert.Equal(" Do Sync From Book M01-A", main.syncBut.Text)
         Assert.Equal("Jones Building", Trim(custaray0(2).name0))
     End Sub
@@ -28,6 +28,7 @@ Public Class JobTests
                                       Application.DoEvents()
                                   End Sub, pin:="1234"))
         Assert.Equal(13, password)
+        Assert.Equal(0, pinUnlocked)
         Assert.True(Forms.mainForm.Visible)
     End Sub
 
@@ -89,6 +90,13 @@ Public Class JobTests
         Read("office\Binvtop.iv3", 1, 20, IvTopLn)
         Assert.Equal("Sent", Trim(IvTopRec0.pda0))
         Assert.Equal("8/0", Tap("mobile"))
+
+        ' A failed copy stops the sync before anything is posted, and it does not report done.
+        dir = Sample()
+        File.Delete(Path.Combine(dir, "office", "catnames.fil"))
+        Assert.DoesNotContain(HandOver, RunChild(dir, "syncBut"))
+        Read("mobile\Ainvtop.iv3", 1, 20, IvTopLn)
+        Assert.Equal("1", IvTopRec0.Jobclass0)
     End Sub
 
     <Fact>

@@ -199,6 +199,11 @@ Public Class RuleTests
         dialog.PasswordBox.Text = "4321"
         dialog.OK_Button.PerformClick()
         Assert.Equal(1, pinUnlocked)
+        password = 13
+        dialog.Show()
+        Assert.True(dialog.Visible)
+        dialog.Exit_Button.PerformClick()
+        password = 12
         ' As the start shows it: unlocked, or with a zero PIN, the dialog ends without a prompt.
         Forms.PasswordForm = Nothing
         Assert.Equal(0, Answering(Sub() Forms.PasswordForm.ShowDialog(), pin:="4321"))
