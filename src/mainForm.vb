@@ -149,7 +149,7 @@ Public Class mainForm
             CompSetup0.ivprefix0 = "A"
         End If
         ' A prefix outside character codes 48 to 90 only gives a warning. The value is still saved
-        ' at 1010.
+        ' below.
         If Asc(UCase(CompSetup0.ivprefix0)) < 48 Or Asc(UCase(CompSetup0.ivprefix0)) > 90 Then
             MsgBox("Setup Data Not found Please Redo Setups " & Asc(UCase(CompSetup0.ivprefix0)), vbCritical Or vbQuestion Or vbSystemModal)
         End If
@@ -207,8 +207,8 @@ Public Class mainForm
 
         Syncfile0.invPre0 = UCase(InvBookBox.Text)
         Syncfile0.QuotePre0 = UCase(QuoteBookBox.Text)
-        ' A trailing space is added. Every other use in this form trims it or, at 1448, cuts it
-        ' off.
+        ' A trailing space is added. Every other use in this form trims it or, in the Pictures
+        ' copy of syncBut_Click, cuts it off.
         Syncfile0.Syncpath0 = Trim(pathBox.Text) & " "
         ' Each user has its own file, mobSync followed by the user number and ".fil", and uses the
         ' same record number.
@@ -536,8 +536,8 @@ Public Class mainForm
         ProgressBar.Value = 15
         ProgressBar.Refresh()
         Application.DoEvents()
-        ' First pass (mode 1) lists tagged invoices in the mobile book. Second pass (mode 2) at
-        ' 1388 lists tagged invoices in the office book.
+        ' First pass (mode 1) lists tagged invoices in the mobile book. Second pass (mode 2),
+        ' after the customer files are copied, lists tagged invoices in the office book.
         findInvToSync(NetPath & CompSetup0.ivprefix0 & "invtop.iv3", 0, 1, IvTopLn)
 
         ProgressBar.Value = 30
@@ -724,8 +724,8 @@ HERE:
 
             For J = 1 To CInt(Val(IvTopRec0.PageLen0))
                 ' crdate0 is read as year in chars 1 to 4 and month in chars 5 to 6, the same
-                ' order 1604 builds from IYear0 and IMonth0. The last argument is 1 here for the
-                ' copy being replaced and 0 at 1574 for the new one.
+                ' order saveinvToLedger builds from IYear0 and IMonth0. The last argument is 1 here
+                ' for the copy being replaced and 0 below for the new one.
                 AdjustStockAndSales(0, ivlist0(J), IvTopRec0.Stat0, CInt(Val(Mid(Trim(IvTopRec0.crdate0), 5, 2))), CInt(Val(Mid(Trim(IvTopRec0.crdate0), 1, 4))), 1)
             Next
             If IvTopRec0.Stat0 = "P" Then
