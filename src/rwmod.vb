@@ -8,7 +8,6 @@ Module rwmod
     ''' </summary>
     <VBFixedString(5)> Public reci0 As String
     Public SortIndex As Integer
-    Private TNetPath As String
     ''' <summary>
     ''' Sorts arr between indexes start and last by the text of each element, so numbers compare as
     ''' strings: 10 comes before 9.
@@ -110,9 +109,7 @@ errorh:
     ''' </summary>
     Public Sub loadNoPath(ByVal openname As String, ByRef endi As Integer, ByRef rcnum As Integer, ByVal typ As Integer, ByVal ln As Integer)
         Dim rc As Integer
-        Dim forBC As String
         rc = 0
-        forBC = ""
         On Error GoTo errorh
         If Not File.Exists(openname) Then
             endi = 0
@@ -324,8 +321,7 @@ errorh:
         ' the message.
         FileClose(1)
         salePNum = Trim(invLinedata0.FileName0) & ".Pbr"
-        ' Part records are read and written at a fixed 448 bytes here.
-        FileOpen(1, Trim(Syncfile0.Syncpath0) & salePNum, OpenMode.Random, , OpenShare.LockReadWrite, 448)
+        FileOpen(1, Trim(Syncfile0.Syncpath0) & salePNum, OpenMode.Random, , OpenShare.LockReadWrite, partln)
         Dim partrec1 As Partrec
         FileGet(1, partrec1, CInt(Val(invLinedata0.recordNum0)))
         If AddTo = 0 Then
@@ -434,7 +430,7 @@ errorh:
             Exit Sub
         End If
         Dim fs As New System.IO.FileStream(NetPath & openname, FileMode.Open, FileAccess.Read, FileShare.ReadWrite, ln)
-        endi = Val(fs.Length) / ln
+        endi = fs.Length / ln
         Dim idx As Integer
         Dim sr As New StreamReader(fs)
         ' The array has ln + 1 slots; only the first ln are filled and the last stays Chr(0).
@@ -491,7 +487,7 @@ errorh:
         FileClose(2)
         endi = 1
         fs = New FileStream(openname, FileMode.Open, FileAccess.Read, FileShare.ReadWrite, ln)
-        endi = Val(fs.Length) / ln
+        endi = fs.Length / ln
         ' Due is 1-based and collects matching record numbers, with dd as the count.
         ReDim Due(endi)
         Dim sr As New StreamReader(fs)
@@ -557,7 +553,7 @@ errorh:
         FileClose(2)
         endi = 1
         fs = New FileStream(openname, FileMode.Open, FileAccess.Read, FileShare.ReadWrite, ln)
-        endi = Val(fs.Length) / ln
+        endi = fs.Length / ln
         Dim sr As New StreamReader(fs)
         Dim datablock(ln) As Char
         ReDim taglist(endi)
@@ -587,8 +583,6 @@ errorh:
                     End If
                 End If
 
-                If Trim(Mid(datablock, 540, 5)) = "Sync" And Trim(Mid(datablock, 7, 1)) = "P" Then
-                End If
                 If Trim(Mid(datablock, 540, 5)) = "Sync" Then
                     tagListTop = tagListTop + 1
                     taglist(tagListTop) = idx
@@ -871,7 +865,7 @@ errorh:
         FileClose(2)
         endi = 1
         Dim fs As New FileStream(NetPath & openname, FileMode.Open, FileAccess.Read, FileShare.ReadWrite, ln)
-        endi = Val(fs.Length) / ln
+        endi = fs.Length / ln
         Dim sr As New StreamReader(fs)
         ' Fifty spare entries leave room for customers added during the session.
         ReDim custaray0(endi + 50)
@@ -984,7 +978,7 @@ errorh:
         FileClose(2)
         endi = 1
         Dim fs As New FileStream(NetPath & openname, FileMode.Open, FileAccess.Read, FileShare.ReadWrite, ln)
-        endi = Val(fs.Length) / ln
+        endi = fs.Length / ln
         Dim sr As New StreamReader(fs)
         Dim datablock(ln) As Char
         Dim rec As String
@@ -1162,16 +1156,11 @@ errorh:
     ''' </summary>
     Private Function GetFontFromRecordf(ByVal rcnum As Integer) As Font
         Dim getf As Font
-        Dim myf As Boolean
-        myf = Trim(HEAD0(rcnum).fontname0).Equals("")
-        If myf = True Then HEAD0(rcnum).fontname0 = Trim("Times New Roman")
+        If Trim(HEAD0(rcnum).fontname0).Equals("") Then HEAD0(rcnum).fontname0 = "Times New Roman"
         getf = New Font(Trim(HEAD0(rcnum).fontname0), 16, System.Drawing.FontStyle.Regular)
-        myf = HEAD0(rcnum).boldtype0.Equals("1")
-        If myf = True Then getf = New Font(getf, getf.Style Or FontStyle.Bold)
-        myf = HEAD0(rcnum).ittype0.Equals("1")
-        If myf = True Then getf = New Font(getf, getf.Style Or FontStyle.Italic)
-        myf = HEAD0(rcnum).underline0.Equals("1")
-        If myf = True Then getf = New Font(getf, getf.Style Or FontStyle.Underline)
+        If HEAD0(rcnum).boldtype0.Equals("1") Then getf = New Font(getf, getf.Style Or FontStyle.Bold)
+        If HEAD0(rcnum).ittype0.Equals("1") Then getf = New Font(getf, getf.Style Or FontStyle.Italic)
+        If HEAD0(rcnum).underline0.Equals("1") Then getf = New Font(getf, getf.Style Or FontStyle.Underline)
         Return getf
     End Function
     ''' <summary>
@@ -1194,7 +1183,6 @@ errorh:
         For I = 1 To 18
             loadone("lhead-" & computer & ".fil", 18, I, 5, 192)
         Next
-        On Error Resume Next
         mainForm.biznamelabel.Font = GetFontFromRecordf(1)
         mainForm.biznamelabel.Text = Trim(HEAD0(1).textdata0)
         If File.Exists(NetPath & Trim(HEAD0(17).textdata0)) Then
@@ -1203,31 +1191,31 @@ errorh:
             ' A missing image is replaced by a blank bitmap, and its name is cleared in memory
             ' only.
             HEAD0(17).textdata0 = ""
-            LogoImage = New Bitmap((My.Resources.white))
+            LogoImage = New Bitmap(My.Resources.white)
         End If
         If File.Exists(NetPath & Trim(HEAD0(13).textdata0)) Then
             payImage1 = New Bitmap(NetPath & Trim(HEAD0(13).textdata0))
         Else
             HEAD0(13).textdata0 = ""
-            payImage1 = New Bitmap((My.Resources.white))
+            payImage1 = New Bitmap(My.Resources.white)
         End If
         If File.Exists(NetPath & Trim(HEAD0(14).textdata0)) Then
             payImage2 = New Bitmap(NetPath & Trim(HEAD0(14).textdata0))
         Else
             HEAD0(14).textdata0 = ""
-            payImage2 = New Bitmap((My.Resources.white))
+            payImage2 = New Bitmap(My.Resources.white)
         End If
         If File.Exists(NetPath & Trim(HEAD0(15).textdata0)) Then
             payImage3 = New Bitmap(NetPath & Trim(HEAD0(15).textdata0))
         Else
             HEAD0(15).textdata0 = ""
-            payImage3 = New Bitmap((My.Resources.white))
+            payImage3 = New Bitmap(My.Resources.white)
         End If
         If File.Exists(NetPath & Trim(HEAD0(16).textdata0)) Then
             payImage4 = New Bitmap(NetPath & Trim(HEAD0(16).textdata0))
         Else
             HEAD0(16).textdata0 = ""
-            payImage4 = New Bitmap((My.Resources.white))
+            payImage4 = New Bitmap(My.Resources.white)
         End If
     End Sub
     ''' <summary>
@@ -1237,7 +1225,6 @@ errorh:
     Public Sub GetSaveLoc(ByVal openname As String, ByRef saveloc As Integer, ByVal typ As Integer, ByVal ln As Integer)
         On Error GoTo errorh
         Dim endi As Integer = 1
-        Dim forBC As String
         saveloc = 0
         Dim fi As FileInfo
         fi = New FileInfo(openname)
@@ -1252,8 +1239,7 @@ errorh:
         For I = 1 To endi
             sr.ReadBlock(datablock, 0, ln)
             If typ = 1 Then
-                forBC = datablock
-                If Val(Mid(forBC, 6, 5)) = 0 Then
+                If Val(Mid(datablock, 6, 5)) = 0 Then
                     saveloc = I
                     sr.Close()
                     fs.Close()
