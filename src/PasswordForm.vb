@@ -52,8 +52,6 @@ Public Class PasswordForm
 
     End Sub
     Private Sub PasswordForm_VisibleChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.VisibleChanged
-        Dim x, y As Integer
-        Dim fil As String
         ' Hiding the dialog ends it; its result says so too, without which Mono leaves the other
         ' windows disabled.
         If Not Visible And Modal Then DialogResult = DialogResult.Cancel
@@ -62,53 +60,51 @@ Public Class PasswordForm
         ' Kept unlocked opens area 12 alone; every other area asks for its own PIN.
         If pinUnlocked = 1 And password = 12 Then Me.Hide()
         ' If computer is 2, this reads "InvSetup2.fil".
-        fil = "InvSetup" & computer & ".fil"
-        x = 0 : y = 1
-        loadone(fil, x, y, 7, compsetupln)
+        loadone("InvSetup" & computer & ".fil", 0, 1, 7, compsetupln)
         unlockck.Visible = False
 
         PasswordBox.Select()
         Select Case password
             Case 1
                 pin = Trim(pinSetup0.pinMaster0)
-                If Val(pin) = 0.0 Then pin = Trim(Str(0))
+                If Val(pin) = 0 Then pin = "0"
             Case 2
                 pin = Trim(pinSetup0.pinBackup0)
-                If Val(pin) = 0.0 Then pin = Trim(Str(0))
+                If Val(pin) = 0 Then pin = "0"
             Case 3
                 pin = Trim(pinSetup0.pinUNins0)
-                If Val(pin) = 0.0 Then pin = Trim(Str(0))
+                If Val(pin) = 0 Then pin = "0"
             Case 4
                 pin = Trim(pinSetup0.pinPhone0)
-                If Val(pin) = 0.0 Then pin = Trim(Str(0))
+                If Val(pin) = 0 Then pin = "0"
             Case 5
                 pin = Trim(pinSetup0.pinDiary0)
-                If Val(pin) = 0.0 Then pin = Trim(Str(0))
+                If Val(pin) = 0 Then pin = "0"
             Case 6
                 pin = Trim(pinSetup0.pinPrice0)
-                If Val(pin) = 0.0 Then pin = Trim(Str(0))
+                If Val(pin) = 0 Then pin = "0"
             Case 7
                 pin = Trim(pinSetup0.pinOrder0)
-                If Val(pin) = 0.0 Then pin = Trim(Str(0))
+                If Val(pin) = 0 Then pin = "0"
             Case 8
                 pin = Trim(pinSetup0.pinCredit0)
-                If Val(pin) = 0.0 Then pin = Trim(Str(0))
+                If Val(pin) = 0 Then pin = "0"
             Case 9
                 pin = Trim(pinSetup0.pinPoint0)
-                If Val(pin) = 0.0 Then pin = Trim(Str(0))
+                If Val(pin) = 0 Then pin = "0"
             Case 10
                 pin = Trim(pinSetup0.pinLedger0)
-                If Val(pin) = 0.0 Then pin = Trim(Str(0))
+                If Val(pin) = 0 Then pin = "0"
             Case 11
                 pin = Trim(pinSetup0.pinInvoice0)
-                If Val(pin) = 0.0 Then pin = Trim(Str(0))
+                If Val(pin) = 0 Then pin = "0"
             Case 12
                 pin = Trim(pinSetup0.pinChangeiv0)
                 ' Only area 12 offers keep unlocked, and only when it has a PIN.
-                If Val(pin) = 0.0 Then pin = Trim(Str(0)) Else unlockck.Visible = True
+                If Val(pin) = 0 Then pin = "0" Else unlockck.Visible = True
             Case 13
                 pin = Trim(pinSetup0.pinRemote0)
-                If Val(pin) = 0.0 Then pin = Trim(Str(0))
+                If Val(pin) = 0 Then pin = "0"
             ' An unknown area number also resets password to 0.
             Case Else
                 password = 0

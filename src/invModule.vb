@@ -1423,7 +1423,6 @@ Module invModule
     ''' </summary>
     Public Function BCaseF(ByVal textdata As String) As String
         If Trim(textdata).Length < 2 Then
-            UCase(textdata & " ")
             Return textdata
         End If
         ' The Mid statement changes only the local ByVal copy, so the caller's string is not
