@@ -22,7 +22,7 @@ Module invModule
     Public D As String
     Public Rub As String
     Public I As Integer
-    Public H As Integer
+    Public userIndex As Integer
     Public J As Integer
     Public K As Integer
     Public P As Integer
@@ -1495,14 +1495,14 @@ L0:
         ' and is overwritten on every call.
         Rub = CurDir() & "\" & "help\" & helpfile
         On Error GoTo L0
-        Dim Firstchance As New Process()
-        Firstchance.StartInfo.FileName = Rub
-        Firstchance.StartInfo.WindowStyle = ProcessWindowStyle.Maximized
+        Dim launcher As New Process()
+        launcher.StartInfo.FileName = Rub
+        launcher.StartInfo.WindowStyle = ProcessWindowStyle.Maximized
         ' In .NET Framework, Start uses the shell by default, so a document name opens in whatever
         ' program is associated with its file type.
-        Firstchance.Start()
+        launcher.Start()
         ' Dispose releases only this Process object. The viewer that was started keeps running.
-        Firstchance.Dispose()
+        launcher.Dispose()
         Exit Sub
 L0:
         On Error Resume Next
@@ -1513,11 +1513,11 @@ L0:
         ' start shows the full path that was tried.
         Rub = CurDir() & "\" & program
         On Error GoTo L0
-        Dim Firstchance As New Process()
-        Firstchance.StartInfo.FileName = Rub
-        Firstchance.StartInfo.WindowStyle = ProcessWindowStyle.Normal
-        Firstchance.Start()
-        Firstchance.Dispose()
+        Dim launcher As New Process()
+        launcher.StartInfo.FileName = Rub
+        launcher.StartInfo.WindowStyle = ProcessWindowStyle.Normal
+        launcher.Start()
+        launcher.Dispose()
         Exit Sub
 L0:
         On Error Resume Next

@@ -170,10 +170,10 @@ Public Class mainForm
 
     Private Sub dfUserBut_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles dfUserBut.Click
 
-        H = userCombo.SelectedIndex
+        userIndex = userCombo.SelectedIndex
 
         loadone("pinSetup" & computer & ".fil", 0, 1, 26, pinsetupln)
-        pinSetup0.user0 = Format(Val(User0(H + 1).userNum0), "00")
+        pinSetup0.user0 = Format(Val(User0(userIndex + 1).userNum0), "00")
 
         saveone("pinSetup" & computer & ".fil", 0, 1, 26, pinsetupln)
 
@@ -181,14 +181,14 @@ Public Class mainForm
 
     Private Sub saveBut_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles saveBut.Click
 
-        ' H comes from the last editUserBut or selection. The name is padded to 14 chars, matching
-        ' userBox.MaxLength, and the email to 50 chars.
-        User0(H + 1).username0 = BCaseF(userBox.Text).PadRight(14)
-        userCombo.Items.Item(H) = User0(H + 1).userNum0 & " - " & User0(H + 1).username0
+        ' userIndex comes from the last editUserBut or selection. The name is padded to 14 chars,
+        ' matching userBox.MaxLength, and the email to 50 chars.
+        User0(userIndex + 1).username0 = BCaseF(userBox.Text).PadRight(14)
+        userCombo.Items.Item(userIndex) = User0(userIndex + 1).userNum0 & " - " & User0(userIndex + 1).username0
 
-        User0(H + 1).userEmail0 = BCaseF(emailbox.Text).PadRight(50)
+        User0(userIndex + 1).userEmail0 = BCaseF(emailbox.Text).PadRight(50)
 
-        saveone("UserName6.fil", 0, H + 1, 4, Userln)
+        saveone("UserName6.fil", 0, userIndex + 1, 4, Userln)
         Syncfile0.catnum0 = (catCombo.SelectedIndex + 101).ToString
         Syncfile0.Banknum0 = (bankCombo.SelectedIndex + 1).ToString
         ' "0" means tagged invoices for this user only and "1" means for all users. For
@@ -212,7 +212,7 @@ Public Class mainForm
         Syncfile0.Syncpath0 = Trim(pathBox.Text) & " "
         ' Each user has its own file, mobSync followed by the user number and ".fil", and uses the
         ' same record number.
-        saveone("mobSync" & (H + 1).ToString & ".fil", 0, H + 1, 3, Syncln)
+        saveone("mobSync" & (userIndex + 1).ToString & ".fil", 0, userIndex + 1, 3, Syncln)
 
         StatLabel.Text = Trim(Syncfile0.Syncpath0)
 
@@ -223,19 +223,19 @@ Public Class mainForm
 
     Private Sub editUserBut_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles editUserBut.Click
 
-        H = userCombo.SelectedIndex
-        If H = -1 Then
+        userIndex = userCombo.SelectedIndex
+        If userIndex = -1 Then
             Beep()
             MsgBox("Select a place in the list to change First.")
             Exit Sub
         End If
       
-        UserNoLabel.Text = (H + 1).ToString
-        userBox.Text = Trim(User0(H + 1).username0)
+        UserNoLabel.Text = (userIndex + 1).ToString
+        userBox.Text = Trim(User0(userIndex + 1).username0)
 
-        emailbox.Text = Trim(User0(H + 1).userEmail0)
+        emailbox.Text = Trim(User0(userIndex + 1).userEmail0)
 
-        loadone("mobSync" & (H + 1).ToString & ".fil", 0, H + 1, 3, Syncln)
+        loadone("mobSync" & (userIndex + 1).ToString & ".fil", 0, userIndex + 1, 3, Syncln)
 
         If Syncfile0.upuser0 = "0" Then upuserck.Checked = True Else upallck.Checked = True
 
@@ -396,75 +396,75 @@ Public Class mainForm
 
     Private Sub userCombo_Leave(ByVal sender As Object, ByVal e As System.EventArgs) Handles userCombo.Leave
 
-        Dim A As Integer
-        H = userCombo.SelectedIndex
-        If H = -1 Then Exit Sub
+        Dim missingSetting As Integer
+        userIndex = userCombo.SelectedIndex
+        If userIndex = -1 Then Exit Sub
 
         ' Any missing setting opens the setup panel for this user straight away.
-        loadone("mobSync" & (H + 1).ToString & ".fil", 0, H + 1, 3, Syncln)
+        loadone("mobSync" & (userIndex + 1).ToString & ".fil", 0, userIndex + 1, 3, Syncln)
         If Val(Syncfile0.catnum0) < 101 Then
             Syncfile0.catnum0 = "101"
-            A = 1
+            missingSetting = 1
         End If
         If Val(Syncfile0.Banknum0) < 1 Then
             Syncfile0.Banknum0 = "1"
-            A = 1
+            missingSetting = 1
         End If
         If Trim(Syncfile0.invPre0) = "" Then
             Syncfile0.invPre0 = "A"
-            A = 1
+            missingSetting = 1
         End If
         If Trim(Syncfile0.QuotePre0) = "" Then
             Syncfile0.QuotePre0 = "A"
-            A = 1
+            missingSetting = 1
         End If
-        If Trim(Syncfile0.Syncpath0) = "" Then A = 1
+        If Trim(Syncfile0.Syncpath0) = "" Then missingSetting = 1
         StatLabel.Text = Trim(Syncfile0.Syncpath0)
-        If A = 1 Then
+        If missingSetting = 1 Then
             editUserBut_Click(Nothing, Nothing)
-            A = 0
+            missingSetting = 0
         End If
 
     End Sub
 
     Private Sub syncBut_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles syncBut.Click
 
-        Dim Fname As String, Npath As String
-        Dim Fnum As Integer, A As Integer, tagIndex As Integer
+        Dim syncFolder As String, mobPre As String
+        Dim mobRecnum As Integer, missingSetting As Integer, tagIndex As Integer
 
-        H = userCombo.SelectedIndex
-        If H = -1 Then
+        userIndex = userCombo.SelectedIndex
+        If userIndex = -1 Then
             MsgBox("No User has been Selected", MsgBoxStyle.Exclamation, "Select a User")
             Exit Sub
         Else
-            usernum = (H + 1)
+            usernum = (userIndex + 1)
         End If
 
         ' Same checks as userCombo_Leave. The sync will not start until all settings are present.
-        loadone("mobSync" & usernum.ToString & ".fil", 0, H + 1, 3, Syncln)
+        loadone("mobSync" & usernum.ToString & ".fil", 0, userIndex + 1, 3, Syncln)
         If Val(Syncfile0.catnum0) < 101 Then
             Syncfile0.catnum0 = "101"
-            A = 1
+            missingSetting = 1
         End If
         If Val(Syncfile0.Banknum0) < 1 Then
             Syncfile0.Banknum0 = "1"
-            A = 1
+            missingSetting = 1
         End If
         If Trim(Syncfile0.invPre0) = "" Then
             Syncfile0.invPre0 = "A"
-            A = 1
+            missingSetting = 1
         End If
         If Trim(Syncfile0.QuotePre0) = "" Then
             Syncfile0.QuotePre0 = "A"
-            A = 1
+            missingSetting = 1
         End If
-        If Trim(Syncfile0.Syncpath0) = "" Then A = 1
+        If Trim(Syncfile0.Syncpath0) = "" Then missingSetting = 1
 
         StatLabel.Text = Trim(Syncfile0.Syncpath0)
-        If A = 1 Then
+        If missingSetting = 1 Then
             MsgBox("Settings must all be set up right to do the Sync and a record has not been set", MsgBoxStyle.Critical, "Setups")
             editUserBut_Click(Nothing, Nothing)
-            A = 0
+            missingSetting = 0
             Exit Sub
         End If
 
@@ -587,15 +587,15 @@ Public Class mainForm
             ' record in the current mobile book.
             If Mid(IvTopRec0.job0, 1, 3) = "M" & Format(Val(computer), "00") Then
 
-                Npath = Mid(IvTopRec0.job0, 5, 1)
-                Fnum = CInt(Val(Mid(IvTopRec0.job0, 6, 4)))
+                mobPre = Mid(IvTopRec0.job0, 5, 1)
+                mobRecnum = CInt(Val(Mid(IvTopRec0.job0, 6, 4)))
                 IvTopRec0.pda0 = Pre & taglist(tagIndex).ToString & " "
                 If IvTopRec0.Stat0 = "P" Then
                     IvTopRec0.Jobclass0 = "2"
                 Else
                     IvTopRec0.Jobclass0 = "0"
                 End If
-                saveInvoice(NetPath, Npath, Fnum)
+                saveInvoice(NetPath, mobPre, mobRecnum)
             Else
                 IvTopRec0.pda0 = Pre & taglist(tagIndex).ToString & " "
                 IvTopRec0.Jobclass0 = "0"
@@ -621,12 +621,12 @@ Public Class mainForm
         Application.DoEvents()
 
         If stockck.Checked = True Then
-            Dim Fname2 As String
+            Dim stockName As String
             For Each foundFile As String In My.Computer.FileSystem.GetFiles(Trim(Syncfile0.Syncpath0), FileIO.SearchOption.SearchTopLevelOnly, "*.Pb?")
                 ' The file name alone, whichever separator the system returns. Example: "C:\d\x.Pbr"
                 ' gives "x.Pbr".
-                Fname2 = Path.GetFileName(foundFile)
-                FileIO.FileSystem.CopyFile(foundFile, NetPath & Fname2, True)
+                stockName = Path.GetFileName(foundFile)
+                FileIO.FileSystem.CopyFile(foundFile, NetPath & stockName, True)
             Next
 
         End If
@@ -639,8 +639,8 @@ Public Class mainForm
             On Error Resume Next
             ' Cutting at the last backslash also drops the trailing space that saveBut appends to
             ' the path.
-            Fname = Syncfile0.Syncpath0.Substring(0, Syncfile0.Syncpath0.LastIndexOf("\") + 1)
-            My.Computer.FileSystem.CopyDirectory(Fname & "Pictures", NetPath & "Pictures", True)
+            syncFolder = Syncfile0.Syncpath0.Substring(0, Syncfile0.Syncpath0.LastIndexOf("\") + 1)
+            My.Computer.FileSystem.CopyDirectory(syncFolder & "Pictures", NetPath & "Pictures", True)
 
         End If
 
@@ -869,11 +869,11 @@ HERE:
 
     Private Sub userCombo_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles userCombo.SelectedIndexChanged
 
-        H = userCombo.SelectedIndex
-        If H = -1 Then Exit Sub
+        userIndex = userCombo.SelectedIndex
+        If userIndex = -1 Then Exit Sub
 
         Syncfile0.Syncpath0 = ""
-        loadone("mobSync" & (H + 1).ToString & ".fil", 0, H + 1, 3, Syncln)
+        loadone("mobSync" & (userIndex + 1).ToString & ".fil", 0, userIndex + 1, 3, Syncln)
 
         StatLabel.Text = Trim(Syncfile0.Syncpath0)
 
